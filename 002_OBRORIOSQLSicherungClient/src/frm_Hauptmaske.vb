@@ -43,6 +43,7 @@ Public Class frm_Hauptmaske
             If T_Status.BackColor = Color.Red Then
                 Me.WindowState = FormWindowState.Normal ' muss nachbearbeitet werden
             ElseIf T_Parameter.Text = "/START" Then ' auf Sicherung im Hintergrund
+                Me.WindowState = FormWindowState.Normal ' Mono fails to show a form closed while minimized
                 Me.Close()
             Else
                 Me.WindowState = FormWindowState.Normal
