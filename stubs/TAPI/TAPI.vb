@@ -4,22 +4,32 @@
 ' goes out as one line on standard output, e.g. "TAPI Connect: Büro -> 0301234567".
 <ProgId("TAPI.TAPI.1")>
 Public Class TAPI
-    Public ReadOnly Property Addresses As New Addresses()
+    Public ReadOnly Property Addresses As Addresses
 
     Public Sub Initialize()
-        For Each Name In (Environment.GetEnvironmentVariable("TAPI_ADDRESSES") & "").Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
-            Addresses.Add(New Address(Name))
-        Next
+        _Addresses = New Addresses(Environment.GetEnvironmentVariable("TAPI_ADDRESSES"))
     End Sub
 End Class
 
 Public Class Addresses
-    Inherits List(Of Address)
+    Private ReadOnly Leitungen As New List(Of Address)
+
+    Public Sub New(Namen As String)
+        For Each Name In (Namen & "").Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
+            Leitungen.Add(New Address(Name))
+        Next
+    End Sub
+
+    Public ReadOnly Property Count As Integer
+        Get
+            Return Leitungen.Count
+        End Get
+    End Property
 
     ' TAPI counts its collections from 1.
-    Default Public Shadows ReadOnly Property Item(Index As Integer) As Address
+    Default Public ReadOnly Property Item(Index As Integer) As Address
         Get
-            Return MyBase.Item(Index - 1)
+            Return Leitungen(Index - 1)
         End Get
     End Property
 End Class
