@@ -46,7 +46,12 @@ Public Class DialerTests
     <Fact>
     Public Sub AFilterThatNoLineHoldsPlacesNoCall()
         Dim Lauf = Waehlen("""0301234567;Keller;;""")
+        Assert.Single(Lauf.Item1.Split(vbLf).Where(Function(Zeile) Zeile.StartsWith("Meldung|")))
         Assert.Contains("Meldung|TAPI Provider Not Found", Lauf.Item1)
+        Assert.DoesNotContain("TAPI Connect", Lauf.Item1)
+        ' With no line at all the dialing fails, and the user is told.
+        Lauf = Starten("CYDEDEX.exe", """0301234567;Büro;;""", "", New Dictionary(Of String, String) From {{"TAPI_ADDRESSES", ""}})
+        Assert.Contains("Meldung|", Lauf.Item1)
         Assert.DoesNotContain("TAPI Connect", Lauf.Item1)
     End Sub
 End Class

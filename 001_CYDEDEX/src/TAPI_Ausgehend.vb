@@ -49,8 +49,8 @@ Module TAPI_Ausgehend
     End Sub
 
     ''' <summary>
-    ''' Any error, including no matching line (addressString stays ""), ends here silently through
-    ''' errhandler.
+    ''' No matching line shows "TAPI Provider Not Found" and places no call; any other error is shown
+    ''' by errhandler.
     ''' </summary>
     Public Sub MakeCall(strNumber, strFilter)
 
@@ -87,8 +87,8 @@ Module TAPI_Ausgehend
                 Exit For
             End If
 
-            ' With no addresses the loop never runs and no message appears.
-            If line = adr.count Then MsgBox("TAPI Provider Not Found")
+            ' With no addresses the loop never runs; CreateCall below then fails and errhandler shows it.
+            If line = adr.count Then MsgBox("TAPI Provider Not Found") : Exit Sub
 
         Next line
 
@@ -99,6 +99,7 @@ Module TAPI_Ausgehend
 
         Exit Sub
 errhandler:
+        MsgBox(Err.Description)
 
     End Sub
 

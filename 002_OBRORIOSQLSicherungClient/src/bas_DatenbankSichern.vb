@@ -72,8 +72,11 @@ Module bas_DatenbankSichern
             SQLCmd.Parameters.AddWithValue("@Sicherungsdatei", Sicherungsordner & "\" & Sicherungsname)
             SQLCmd.CommandType = CommandType.Text                                       ' Übergibt die Art des Command's (Text oder SQL Script)
             Connection.Open()                                                           ' Öffnet die Verbindung
-            SQLCmd.ExecuteNonQuery()                                                    ' Führt den SQL Command aus
-            Connection.Close()                                                          ' Schließt die Verbindung
+            Try
+                SQLCmd.ExecuteNonQuery()                                                ' Führt den SQL Command aus
+            Finally
+                Connection.Close()                                                      ' Schließt die Verbindung, auch bei Fehler
+            End Try
 
             frm_Hauptmaske.T_Status.Text = "Datenbank wurde gesichert"
             frm_Hauptmaske.Text = "Datenbank Sicherung OK"

@@ -26,6 +26,7 @@ Module bas_IniAuslesen
                 value = reader.ReadLine() ' Lese den Wert 
             End If
         Loop Until line Is Nothing
+        reader.Close()
         Return value
 
     End Function

@@ -6,11 +6,11 @@ Public Class frm_Hauptmaske
         T_InfoVersion.Text = "copyright© 2013-2014 by Nordlicht Software Version 1.1.15"
 
         ' Command() is the whole argument string. A trailing "/START" and the space before it (7
-        ' characters) are cut off, so "D:\Sich /START" gives "D:\Sich".
+        ' characters) are cut off, so "D:\Sich /START" gives "D:\Sich" and "/START" alone no folder.
         If Strings.Right(Command(), 6) = "/START" Then
             T_Parameter.Text = "/START"
             T_Sicherungsordner.Text = Command()
-            T_Sicherungsordner.Text = Strings.Left(T_Sicherungsordner.Text, Len(T_Sicherungsordner.Text) - 7)
+            T_Sicherungsordner.Text = Strings.Left(T_Sicherungsordner.Text, Math.Max(Len(T_Sicherungsordner.Text) - 7, 0))
         Else
             T_Sicherungsordner.Text = Command()
         End If
