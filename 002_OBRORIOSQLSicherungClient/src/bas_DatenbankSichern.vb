@@ -96,8 +96,8 @@ Module bas_DatenbankSichern
             ' The window is restored so an error is visible even if the tool was started
             ' minimized.
             frm_Hauptmaske.WindowState = FormWindowState.Normal
-            frm_Hauptmaske.T_Status.Text = ex.Message.ToString
-            frm_Hauptmaske.Text = "FEHLER " & ex.Message.ToString
+            frm_Hauptmaske.T_Status.Text = ex.Message
+            frm_Hauptmaske.Text = "FEHLER " & ex.Message
             frm_Hauptmaske.T_Status.BackColor = Color.Red
         End Try
     End Sub

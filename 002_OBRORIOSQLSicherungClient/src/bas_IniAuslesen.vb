@@ -2,11 +2,8 @@ Imports System
 
 Module bas_IniAuslesen
     Dim PfadDatenbank As String                     'Variable für den Pfad zur Database.ini
-    Dim suchen02 As String
 
     Public Function IniAuslesen(ByVal PfadDatei, ByVal Suchen)  'IniAuslesen
-        suchen02 = Suchen
-
         'Deklaration
         Dim reader As System.IO.TextReader      'Dim reader
         ' The whole file is read even after a match, so if a key appears twice the last value
@@ -22,7 +19,7 @@ Module bas_IniAuslesen
             line = reader.ReadLine()
 
             ' Prüfe den Anfang des Strings auf den gesuchten Wert
-            If line = suchen02 Then
+            If line = Suchen Then
                 value = reader.ReadLine() ' Lese den Wert 
             End If
         Loop Until line Is Nothing
@@ -35,11 +32,11 @@ Module bas_IniAuslesen
         Dim value As String = ""
         ' Keeps every sixth character, starting at position 6. For a 13-character input, positions
         ' 6 and 12 give a 2-character result. Fewer than 6 characters give an empty password.
-        Dim zeichen01 As String = 5
+        Dim position As Integer = 5
 
-        While Len(Kennwort) > zeichen01
-            value = value & Mid(Kennwort, zeichen01 + 1, 1)
-            zeichen01 = zeichen01 + 6
+        While Len(Kennwort) > position
+            value = value & Mid(Kennwort, position + 1, 1)
+            position = position + 6
         End While
 
         Return value

@@ -25,7 +25,7 @@ Public Class frm_Hauptmaske
             DatenbankSichern()
         End If
     End Sub
-    Private Sub frm_A_Hauptmaske_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub frm_Hauptmaske_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         HauptmaskeStarten()
     End Sub
 
