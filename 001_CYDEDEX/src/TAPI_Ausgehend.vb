@@ -59,12 +59,12 @@ Module TAPI_Ausgehend
         Dim tapi As Object
         Dim adr As Object
         Dim oAddress As Object
-        Dim CallTone As Object
+        Dim callControl As Object
         Dim line As Object
 
         'Initialisierung
-        Dim addressString
-        addressString = ""
+        Dim selectedAddress
+        selectedAddress = ""
         Dim callMediaMode
         callMediaMode = 1
 
@@ -82,8 +82,8 @@ Module TAPI_Ausgehend
 
             ' The first address whose name contains the filter wins; an empty filter matches the
             ' first non-empty name.
-            If (InStr(oAddress.AddressName, CStr(strFilter)) > 0) AndAlso (InStr(oAddress.AddressName, CStr(strFilter)) <> 0) Then
-                addressString = oAddress
+            If InStr(oAddress.AddressName, CStr(strFilter)) > 0 Then
+                selectedAddress = oAddress
                 Exit For
             End If
 
@@ -92,10 +92,10 @@ Module TAPI_Ausgehend
 
         Next line
 
-        CallTone = addressString.CreateCall(strNumber, callMediaMode, 4)
+        callControl = selectedAddress.CreateCall(strNumber, callMediaMode, 4)
 
         ' False returns without waiting for the connection.
-        CallTone.Connect(False)
+        callControl.Connect(False)
 
         Exit Sub
 errhandler:
